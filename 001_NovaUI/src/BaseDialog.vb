@@ -1,0 +1,27 @@
+Imports Nova.Tools
+
+Partial Public Class BaseDialog
+
+  Private Sub frmNOVA_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Me.Cursor = Cursors.Default
+  End Sub
+
+  Private Sub frmNOVA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Dim autInfo As System.Reflection.Assembly
+    Dim myFVI As FileVersionInfo
+
+    ' The entry assembly can be Nothing, for example under the designer. In that case the designer
+    ' title and icon stay.
+    autInfo = System.Reflection.Assembly.GetEntryAssembly()
+    If autInfo IsNot Nothing Then
+      myFVI = FileVersionInfo.GetVersionInfo(autInfo.Location)
+      Me.Text = myFVI.FileDescription
+      Me.Icon = GetAssocIcon(myFVI.FileName, IconSize.Small)
+      myFVI = Nothing
+    End If
+  End Sub
+
+  Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+    Me.Close()
+  End Sub
+End Class

@@ -1,0 +1,81 @@
+Imports Microsoft.VisualBasic
+Imports System.Globalization
+
+Namespace Dialog
+Public Class CalendarWeek
+    Private _WeekOfYear As Integer
+    Public Property WeekOfYear() As Integer
+        Get
+            Return _WeekOfYear
+        End Get
+        Set(ByVal value As Integer)
+            _WeekOfYear = value
+        End Set
+    End Property
+
+    Private _Year As Integer
+    Public Property Year() As Integer
+        Get
+            Return _Year
+        End Get
+        Set(ByVal value As Integer)
+            _Year = value
+        End Set
+    End Property
+
+    Private _FirstDate As DateTime
+    Public Property FirstDate() As DateTime
+        Get
+            Return _FirstDate
+        End Get
+        Set(ByVal value As DateTime)
+            _FirstDate = value
+        End Set
+    End Property
+
+    Private _LastDate As DateTime
+    Public Property LastDate() As DateTime
+        Get
+            Return _LastDate
+        End Get
+        Set(ByVal value As DateTime)
+            _LastDate = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Uses the current culture's first weekday and week rule. Example for Monday-first weeks in a
+    ''' year starting on a Thursday: the start day is the Monday three days earlier. Jan 1 is in
+    ''' week 1, so week 3 starts 14 days after that Monday.
+    ''' </summary>
+    Public Shared Function GetFirstDateOfWeek(ByVal year As Integer, ByVal week As Integer) As DateTime
+
+        Dim cultInfo As CultureInfo = CultureInfo.CurrentCulture
+        ' A year outside 1 to 9999 throws here. The week is not checked, so week 0 or 60 gives
+        ' dates outside the year.
+        Dim firstDayOfYear As DateTime = New DateTime(year, 1, 1)
+        ' DayOfWeek counts Sunday as 0, so the offset lies between -6 and +6.
+        Dim daysOffset As Integer = CInt(cultInfo.DateTimeFormat.FirstDayOfWeek) - CInt(firstDayOfYear.DayOfWeek)
+        Dim firstWeekDay As DateTime = firstDayOfYear.AddDays(daysOffset)
+        Dim firstWeek As Integer = cultInfo.Calendar.GetWeekOfYear(firstDayOfYear, cultInfo.DateTimeFormat.CalendarWeekRule, cultInfo.DateTimeFormat.FirstDayOfWeek)
+        If (firstWeek <= 1 OrElse firstWeek > 50) Then
+            week = week - 1
+        End If
+        Return firstWeekDay.AddDays(week * 7)
+
+    End Function
+
+    Sub New(ByVal year As Integer, ByVal week As Integer)
+        Me.Year = year
+        Me.WeekOfYear = week
+        Me.FirstDate = GetFirstDateOfWeek(year, week)
+        ' Both dates are at midnight, so any time later on the last day is past LastDate.
+        Me.LastDate = Me.FirstDate.AddDays(6)
+    End Sub
+
+    Public Overrides Function ToString() As String
+        ' The "KW" prefix is fixed, while the dates follow the current culture's short format.
+        Return "KW " & Me.WeekOfYear & " (" & Me.FirstDate.ToShortDateString & " - " & Me.LastDate.ToShortDateString & ")"
+    End Function
+End Class
+End Namespace

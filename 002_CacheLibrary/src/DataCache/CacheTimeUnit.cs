@@ -1,0 +1,10 @@
+namespace DataCache
+{
+    /// <summary>
+    /// The unit in which StoreInCache counts the age of a stored result.
+    /// </summary>
+    public enum CacheTimeUnit
+    {
+        Minutes
+    }
+}

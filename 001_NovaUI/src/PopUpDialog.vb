@@ -78,7 +78,7 @@ Public Class PopUpDialog
         ' The wait cursor stays until the parent window activates.
         Me.Cursor = Cursors.WaitCursor
 
-        fileVer = Tools.GetExeVersion()
+        fileVer = Nova.Tools.GetExeVersion()
 
         Me.Text = fileVer.FileDescription
         Me.lblTitle.Text = fileVer.FileDescription
@@ -86,8 +86,8 @@ Public Class PopUpDialog
 
         ' The icons come from the entry assembly's file, so they belong to the host executable
         ' rather than this library.
-        Me.Icon = Tools.GetAssocIcon(Assembly.GetEntryAssembly.Location, Tools.IconSize.Small)
-        bmpIcon = Tools.GetAssocIconBitmap(Assembly.GetEntryAssembly.Location, Tools.IconSize.Large)
+        Me.Icon = Tools.GetAssocIcon(Assembly.GetEntryAssembly.Location, Nova.Tools.IconSize.Small)
+        bmpIcon = Tools.GetAssocIconBitmap(Assembly.GetEntryAssembly.Location, Nova.Tools.IconSize.Large)
         bmpTemp = New Bitmap(Me.picIcon.Width, Me.picIcon.Height)
 
         grpBT = Graphics.FromImage(bmpTemp)

@@ -12,7 +12,7 @@ Namespace Extensions
 
             ' The character is passed apart from Text, together with the caret position and
             ' selection length, so it can be checked before it is entered.
-            Return Tools.IsValidDecimalNumber(textBox.Text _
+            Return Nova.Tools.IsValidDecimalNumber(textBox.Text _
             , character, textBox.SelectionStart, textBox.SelectionLength _
             , decimalPlaces)
 
@@ -23,7 +23,7 @@ Namespace Extensions
         , ByVal character As Char, ByVal decimalPlaces As Integer, ByVal maxValue As Decimal) As Boolean
 
             ' Same check, but also bounded by maxValue.
-            Return Tools.IsValidDecimalNumber(textBox.Text _
+            Return Nova.Tools.IsValidDecimalNumber(textBox.Text _
             , character, textBox.SelectionStart, textBox.SelectionLength _
             , decimalPlaces, maxValue)
 

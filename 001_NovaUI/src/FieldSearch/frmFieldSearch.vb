@@ -128,11 +128,11 @@ Public Class frmFieldSearch
             dt.Rows.Add(r)
             r("ID") = Comparing
             Select Case Comparing
-                Case FieldSearch.ComparingID.Part
+                Case FieldSearch.ComparingID.PartOfField
                     r("Caption") = "Teil des Feldinhaltes"
-                Case FieldSearch.ComparingID.First
+                Case FieldSearch.ComparingID.BeginningOfField
                     r("Caption") = "Anfang des Feldinhaltes"
-                Case FieldSearch.ComparingID.Whole
+                Case FieldSearch.ComparingID.WholeField
                     r("Caption") = "Ganzes Feld"
             End Select
         Next
@@ -158,9 +158,9 @@ Public Class frmFieldSearch
             Select Case Direction
                 Case FieldSearch.DirectionID.All
                     r("Caption") = "Alle"
-                Case FieldSearch.DirectionID.Down
+                Case FieldSearch.DirectionID.Downwards
                     r("Caption") = "Abwärts"
-                Case FieldSearch.DirectionID.Up
+                Case FieldSearch.DirectionID.Upwards
                     r("Caption") = "Aufwärts"
             End Select
         Next

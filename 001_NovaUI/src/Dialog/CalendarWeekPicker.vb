@@ -1,0 +1,67 @@
+Imports System.Globalization
+
+Namespace Dialog
+''' <summary>
+''' Lets the user choose a calendar week of a year.
+''' </summary>
+Public Class CalendarWeekPicker
+
+    Private mYear As Integer = Date.Today.Year
+
+    ''' <summary>
+    ''' The year whose weeks are listed; this year at first.
+    ''' </summary>
+    Public Property Year() As Integer
+        Get
+            Return mYear
+        End Get
+        Set(ByVal value As Integer)
+            mYear = value
+            FillWeeks()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The chosen week.
+    ''' </summary>
+    Public ReadOnly Property CalendarWeek() As CalendarWeek
+        Get
+            Return CType(lstWeeks.SelectedItem, CalendarWeek)
+        End Get
+    End Property
+
+    Public Sub New()
+        InitializeComponent()
+        FillWeeks()
+    End Sub
+
+    Private Sub FillWeeks()
+        Dim format As DateTimeFormatInfo = CultureInfo.CurrentCulture.DateTimeFormat
+        Dim calendar As Calendar = CultureInfo.CurrentCulture.Calendar
+        Dim lastDay As New Date(mYear, 12, 31)
+        Dim weeks As Integer = Enumerable.Range(0, 7).Max(Function(i) calendar.GetWeekOfYear(lastDay.AddDays(-i), format.CalendarWeekRule, format.FirstDayOfWeek))
+        lblYear.Text = CStr(mYear)
+        lstWeeks.Items.Clear()
+        For week As Integer = 1 To weeks
+            lstWeeks.Items.Add(New CalendarWeek(mYear, week))
+        Next
+        If mYear = Date.Today.Year Then
+            lstWeeks.SelectedIndex = calendar.GetWeekOfYear(Date.Today, format.CalendarWeekRule, format.FirstDayOfWeek) - 1
+        Else
+            lstWeeks.SelectedIndex = 0
+        End If
+    End Sub
+
+    Private Sub cmdPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrevious.Click
+        Year = mYear - 1
+    End Sub
+
+    Private Sub cmdNext_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdNext.Click
+        Year = mYear + 1
+    End Sub
+
+    Private Sub lstWeeks_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstWeeks.DoubleClick
+        cmdOK.PerformClick()
+    End Sub
+End Class
+End Namespace

@@ -5,7 +5,7 @@ Namespace Nova.Extensions
     Public Module DateTimeExtensions
 
         Private ReadOnly SqlServerMinDate As New Date(1753, 1, 1)
-        Private ReadOnly SqlServerMaxDate As Date = New Date(9999, 12, 31).AddDays(1).AddTicks(-1)
+        Private ReadOnly SqlServerMaxDate As New Date(9999, 12, 31, 23, 59, 59, 997)
 
         ''' <summary>
         ''' True inside SQL Server's datetime range (1753-01-01 to 9999-12-31).

@@ -104,7 +104,10 @@ Public Class CustomerForm
         mFieldSearch.FieldSearch.DataView = customers.DefaultView
         mFieldSearch.SetEnableQuickSearch(txtName, True)
         mFieldSearch.SetColumnName(txtName, "Name")
-        AddHandler mFieldSearch.RowFound, Sub(sender, e) txtName.Text = CStr(customers.DefaultView(e.Position)("Name"))
+        AddHandler mFieldSearch.RowFound, Sub(sender, e)
+                                              mFieldSearch.FieldSearch.Position = e.Position
+                                              txtName.Text = CStr(customers.DefaultView(e.Position)("Name"))
+                                          End Sub
 
         mChangeMonitor.SetObserve(txtName, True)
         mChangeMonitor.SetObserve(dtbBirthday, True)

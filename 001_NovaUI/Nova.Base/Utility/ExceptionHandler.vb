@@ -82,7 +82,7 @@ Namespace Nova.Utility
 
         Private Shared Sub AddText(parent As XmlElement, name As String, value As String)
             Dim node As XmlElement = parent.OwnerDocument.CreateElement(name)
-            node.InnerText = If(value, "") & Environment.NewLine
+            node.InnerText = If(String.IsNullOrEmpty(value), "", value & Environment.NewLine)
             parent.AppendChild(node)
         End Sub
 

@@ -9,9 +9,24 @@ Friend Module TestSetup
     ''' Runs the action once a modal dialog of type T is open, from the dialog's own message loop.
     ''' </summary>
     Friend Sub WhenDialogOpens(Of T As Form)(action As Action(Of T))
+        WhenDialogOpens(Of T)(Function(f) True, action)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action once a message box (MsgBox, MessageBox.Show) is open; it gets the box's text.
+    ''' </summary>
+    Friend Sub WhenMessageBoxOpens(action As Action(Of Form, String))
+        WhenDialogOpens(Of Form)(Function(f) f.GetType().Name = "MessageBoxForm",
+                                 Sub(box)
+                                     Dim text = String.Join(" ", box.Controls.Cast(Of Control)().Select(Function(c) c.Text))
+                                     action(box, box.Text & " " & text & " " & CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(box)))
+                                 End Sub)
+    End Sub
+
+    Friend Sub WhenDialogOpens(Of T As Form)(predicate As Func(Of T, Boolean), action As Action(Of T))
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   Dim dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(predicate)
                                    If dialog IsNot Nothing AndAlso dialog.Visible Then
                                        timer.Stop()
                                        timer.Dispose()

@@ -67,8 +67,18 @@ Namespace Telerik.WinControls.UI
         Inherits TextBox
     End Class
 
+    ''' <summary>A check box whose Checked goes through CheckState, so CheckStateChanged follows it.</summary>
     Public Class RadCheckBox
         Inherits CheckBox
+
+        Public Shadows Property Checked As Boolean
+            Get
+                Return MyBase.Checked
+            End Get
+            Set(value As Boolean)
+                CheckState = If(value, CheckState.Checked, CheckState.Unchecked)
+            End Set
+        End Property
     End Class
 
     ''' <summary>A radio button that also reports CheckStateChanged.</summary>

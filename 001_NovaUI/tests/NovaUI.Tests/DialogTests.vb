@@ -85,9 +85,7 @@ Public Class DialogTests
             Assert.StartsWith("Version ", Find(Of Label)(popUp, "lblVer").Text)
             Assert.NotNull(Find(Of PictureBox)(popUp, "picIcon").Image)
             parent.Show()
-            ' Without a window manager Xvfb reports no activation, so the test raises it as the
-            ' system does when the parent window gets the focus.
-            GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parent, {EventArgs.Empty})
+            Activate(parent)
             Application.DoEvents()
             Assert.True(popUp.IsDisposed)
         End Using

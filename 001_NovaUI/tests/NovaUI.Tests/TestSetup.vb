@@ -36,6 +36,14 @@ Friend Module TestSetup
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Raises the form's activation as the system does when it gets the focus: Xvfb without a
+    ''' window manager reports none.
+    ''' </summary>
+    Friend Sub Activate(form As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {EventArgs.Empty})
+    End Sub
+
     Friend Function Find(Of T As Control)(parent As Control, name As String) As T
         Return CType(parent.Controls.Find(name, True).First(), T)
     End Function

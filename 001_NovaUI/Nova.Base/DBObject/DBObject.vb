@@ -12,6 +12,7 @@ Namespace Nova.DBObject
         Private ReadOnly mMapping As DBMapping
         Private ReadOnly mDataFactory As DataFactory
         Private mRow As DataRow
+        Private mRowBeforeNewRow As DataRow
         Private mIsNewRow As Boolean
 
         Protected Sub New(args As DBObjectArgs, mapping As DBMapping)
@@ -73,6 +74,7 @@ Namespace Nova.DBObject
         End Property
 
         Public Sub NewRow(context As INewRowContext)
+            If Not mIsNewRow Then mRowBeforeNewRow = mRow
             mRow = LoadTable(-1).NewRow()
             mIsNewRow = True
         End Sub
@@ -122,11 +124,11 @@ Namespace Nova.DBObject
         End Sub
 
         ''' <summary>
-        ''' Drops the edits, or the new row.
+        ''' Drops the edits, or the new row and returns to the row before it.
         ''' </summary>
         Public Sub Cancel()
             If mIsNewRow Then
-                mRow = Nothing
+                mRow = mRowBeforeNewRow
                 mIsNewRow = False
             ElseIf mRow IsNot Nothing Then
                 mRow.RejectChanges()

@@ -68,6 +68,20 @@ Public Class BaseRulesTests
     End Sub
 
     <Fact>
+    Public Sub DataConnectionDialogKeepsTheConnectionStringWithPersistSecurityInfo()
+#Disable Warning BC40000
+        Using dialog As New Nova.UI.DataConnectionDialog()
+#Enable Warning BC40000
+            Assert.Equal("", dialog.ConnectionString)
+            dialog.ConnectionString = "Provider=SQLOLEDB;Data Source=server;User ID=nova"
+            Assert.Equal("server", dialog.Connection("Data Source"))
+            Assert.Equal("True", dialog.Connection("Persist Security Info"))
+            Assert.Contains("user id=nova", dialog.ConnectionString.ToLowerInvariant())
+            Assert.False(dialog.Changed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Check4ArgumentNullThrowsOnlyForNothing()
         Dim ex = Assert.Throws(Of ArgumentNullException)(Sub() Call CStr(Nothing).Check4ArgumentNull("value", Nothing))
         Assert.Equal("value", ex.ParamName)

@@ -190,7 +190,12 @@ Public Class ControlTests
             Dim inPanel As New Panel With {.Top = 120}
             Dim nested As New ComboBox()
             inPanel.Controls.Add(nested)
-            form.Controls.AddRange({first, second, readOnlyBox, excluded, inPanel, New Button With {.Top = 150}})
+            Dim dockingTab As New C1.Win.C1Command.C1DockingTab With {.Top = 180, .Size = New Size(200, 60)}
+            Dim page As New C1.Win.C1Command.C1DockingTabPage With {.Size = New Size(200, 60)}
+            Dim radBox As New Telerik.WinControls.UI.RadTextBox With {.Size = New Size(150, 20)}
+            page.Controls.Add(radBox)
+            dockingTab.Controls.Add(page)
+            form.Controls.AddRange({first, second, readOnlyBox, excluded, inPanel, New Button With {.Top = 150}, dockingTab})
             Using highlighter As New FocusPositionHighlighter With {.FocusBackColor = Color.Yellow}
                 highlighter.Exclude(excluded)
                 highlighter.Form = form
@@ -211,6 +216,10 @@ Public Class ControlTests
                 nested.Focus()
                 Application.DoEvents()
                 Assert.Equal(Color.Yellow, nested.BackColor)
+                radBox.Controls(0).Focus()
+                Application.DoEvents()
+                Assert.Equal(Color.Yellow, radBox.Controls(0).BackColor)
+                Assert.NotEqual(Color.Yellow, nested.BackColor)
             End Using
         End Using
     End Sub

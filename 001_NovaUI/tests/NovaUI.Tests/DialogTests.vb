@@ -72,6 +72,26 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub AddressLinksStartTheirTargets()
+        Dim marker = Path.GetTempFileName()
+        Dim target = Path.GetTempFileName() & ".sh"
+        File.WriteAllText(target, "#!/bin/sh" & vbLf & "echo started > '" & marker & "'" & vbLf)
+        Process.Start("chmod", "+x " & target).WaitForExit()
+        File.Delete(marker)
+        Using address As New AddressNova With {.Link = target}
+            Dim label = Find(Of LinkLabel)(address, "WebsiteLinkLabel")
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(label, {New LinkLabelLinkClickedEventArgs(label.Links(0))})
+            For i = 1 To 50
+                If File.Exists(marker) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Assert.True(File.Exists(marker))
+        End Using
+        File.Delete(marker)
+        File.Delete(target)
+    End Sub
+
+    <Fact>
     Public Sub PopUpClosesWhenItsParentActivates()
         InProgram.Run("DialogTests.ShowPopUp")
     End Sub

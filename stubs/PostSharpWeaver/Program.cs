@@ -37,7 +37,7 @@ namespace PostSharpWeaver
                 {
                     foreach (var method in type.Methods.Where(m => m.HasBody).ToList())
                     {
-                        var aspect = method.CustomAttributes.FirstOrDefault(a => IsAspect(a.AttributeType));
+                        var aspect = method.CustomAttributes.FirstOrDefault(a => FindBase(a.AttributeType) != null);
                         if (aspect != null && !type.Fields.Any(f => f.Name == "<" + method.Name + ">aspect"))
                         {
                             Weave(module, type, method, aspect.AttributeType);
@@ -54,21 +54,9 @@ namespace PostSharpWeaver
             return 0;
         }
 
-        private static bool IsAspect(TypeReference type)
-        {
-            for (var t = type.Resolve(); t != null; t = t.BaseType?.Resolve())
-            {
-                if (t.FullName == AspectBase)
-                {
-                    return true;
-                }
-            }
-            return false;
-        }
-
         private static void Weave(ModuleDefinition module, TypeDefinition type, MethodDefinition method, TypeReference aspectType)
         {
-            var aspectBase = module.ImportReference(FindBase(aspectType.Resolve()));
+            var aspectBase = module.ImportReference(FindBase(aspectType));
             var aspectDef = aspectBase.Resolve();
             var argsType = aspectDef.Module.GetType("PostSharp.Aspects.MethodExecutionArgs");
             var argumentsType = aspectDef.Module.GetType("PostSharp.Aspects.Arguments");
@@ -221,13 +209,19 @@ namespace PostSharpWeaver
             il.Emit(OpCodes.Ret);
         }
 
-        private static TypeDefinition FindBase(TypeDefinition type)
+        /// <summary>
+        /// The OnMethodBoundaryAspect that the type derives from, or null.
+        /// </summary>
+        private static TypeDefinition FindBase(TypeReference type)
         {
-            while (type.FullName != AspectBase)
+            for (var t = type.Resolve(); t != null; t = t.BaseType?.Resolve())
             {
-                type = type.BaseType.Resolve();
+                if (t.FullName == AspectBase)
+                {
+                    return t;
+                }
             }
-            return type;
+            return null;
         }
     }
 }

@@ -86,13 +86,14 @@ Namespace Nova.DBObject
         Public Sub Update(context As IUpdateContext, refresh As Boolean)
             Dim columns = mRow.Table.Columns.Cast(Of DataColumn)().Where(Function(c) c.ColumnName <> mMapping.PrimaryKey).ToList()
             Dim command As IDbCommand
-            Dim newID As Object = Nothing
             If mIsNewRow Then
                 command = mDataFactory.GetCommand("INSERT INTO " & mMapping.TableName & " (" &
                     String.Join(", ", columns.Select(Function(c) c.ColumnName)) & ") VALUES (" &
                     String.Join(", ", columns.Select(Function(c, i) "@p" & i)) & ")")
                 AddValues(command, columns)
-                newID = mDataFactory.Execute(command, "SELECT MAX(" & mMapping.PrimaryKey & ") FROM " & mMapping.TableName)
+                Dim newID = mDataFactory.Execute(command, "SELECT MAX(" & mMapping.PrimaryKey & ") FROM " & mMapping.TableName)
+                mRow.Table.Columns(mMapping.PrimaryKey).ReadOnly = False
+                mRow(mMapping.PrimaryKey) = CInt(newID)
             Else
                 command = mDataFactory.GetCommand("UPDATE " & mMapping.TableName & " SET " &
                     String.Join(", ", columns.Select(Function(c, i) c.ColumnName & " = @p" & i)) &
@@ -100,10 +101,6 @@ Namespace Nova.DBObject
                 AddValues(command, columns)
                 Nova.Utility.DataFactory.AddParameter(command, "@ID", ID)
                 mDataFactory.Execute(command)
-            End If
-            If mIsNewRow Then
-                mRow.Table.Columns(mMapping.PrimaryKey).ReadOnly = False
-                mRow(mMapping.PrimaryKey) = CInt(newID)
             End If
             mIsNewRow = False
             If refresh Then Me.Refresh() Else mRow.AcceptChanges()

@@ -60,7 +60,7 @@ Namespace Nova
         End Function
 
         Public Function IsValidForPattern(text As String, pattern As String) As Boolean
-            Return Regex.IsMatch(text, pattern)
+            Return Regex.IsMatch(text, "\A(?:" & pattern & ")\z")
         End Function
 
         ''' <summary>

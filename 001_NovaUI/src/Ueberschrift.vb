@@ -94,7 +94,7 @@ Public Class Ueberschrift
         ' Farbverlauf von BackColor nach BackColor2, der das
         ' 'Überschrift' Steuerelement ausfüllt.
         Dim b2 As New Drawing2D.LinearGradientBrush(New System.Drawing.Point(szCaption.Width, 0),
-           New System.Drawing.Point(e.ClipRectangle.Width, 0 + 5), Me.BackColor, Me.BackColor2)
+           New System.Drawing.Point(Me.Width, 0 + 5), Me.BackColor, Me.BackColor2)
 
         ' zu zeichnendes Rechteck ausfüllen
         e.Graphics.FillRectangle(b2, e.ClipRectangle)

@@ -127,8 +127,8 @@ Public Class WindowManager
       If WindowList.WindowList.ImplementsIWindowList(sender.GetType) Then
         RemoveHandler DirectCast(sender, IWindowList).WindowList.TextChange, AddressOf TextChange
       End If
-      ' During close-all the menu rebuilds once when the loop has finished.
-      If (mWindowMenue Is Nothing) OrElse (mWindowMenue.AlleFensterSchliesend = False) Then
+      ' During close-all the menu and the list are rebuilt once, when the last window has closed.
+      If (mWindowMenue Is Nothing) OrElse (mWindowMenue.AlleFensterSchliesend = False) OrElse (mChildren.Count = 0) Then
         SetWindowList()
       End If
     Catch ex As Exception
@@ -166,7 +166,7 @@ Public Class WindowManager
     For Each Window As Form In mChildren
       If Window Is pfrmMdiChild Then
         Window.Show()
-        Window.BringToFront()
+        Window.Activate()
         SetWindowList()
         Exit Sub
       End If

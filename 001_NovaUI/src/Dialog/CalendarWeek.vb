@@ -58,7 +58,9 @@ Public Class CalendarWeek
         Dim daysOffset As Integer = CInt(cultInfo.DateTimeFormat.FirstDayOfWeek) - CInt(firstDayOfYear.DayOfWeek)
         Dim firstWeekDay As DateTime = firstDayOfYear.AddDays(daysOffset)
         Dim firstWeek As Integer = cultInfo.Calendar.GetWeekOfYear(firstDayOfYear, cultInfo.DateTimeFormat.CalendarWeekRule, cultInfo.DateTimeFormat.FirstDayOfWeek)
-        If (firstWeek <= 1 OrElse firstWeek > 50) Then
+        ' Week 1 starts at the start day found when Jan 1 lies in the previous year's last week, and
+        ' one week earlier when Jan 1 is in week 1 or the start day lies after Jan 1.
+        If (firstWeek <= 1 OrElse firstWeekDay > firstDayOfYear) Then
             week = week - 1
         End If
         Return firstWeekDay.AddDays(week * 7)

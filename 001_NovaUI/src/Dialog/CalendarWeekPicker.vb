@@ -38,18 +38,15 @@ Public Class CalendarWeekPicker
     Private Sub FillWeeks()
         Dim format As DateTimeFormatInfo = CultureInfo.CurrentCulture.DateTimeFormat
         Dim calendar As Calendar = CultureInfo.CurrentCulture.Calendar
-        Dim lastDay As New Date(mYear, 12, 31)
-        Dim weeks As Integer = Enumerable.Range(0, 7).Max(Function(i) calendar.GetWeekOfYear(lastDay.AddDays(-i), format.CalendarWeekRule, format.FirstDayOfWeek))
+        ' 28 December always lies in the year's last week.
+        Dim weeks As Integer = calendar.GetWeekOfYear(New Date(mYear, 12, 28), format.CalendarWeekRule, format.FirstDayOfWeek)
         lblYear.Text = CStr(mYear)
         lstWeeks.Items.Clear()
         For week As Integer = 1 To weeks
             lstWeeks.Items.Add(New CalendarWeek(mYear, week))
         Next
-        If mYear = Date.Today.Year Then
-            lstWeeks.SelectedIndex = calendar.GetWeekOfYear(Date.Today, format.CalendarWeekRule, format.FirstDayOfWeek) - 1
-        Else
-            lstWeeks.SelectedIndex = 0
-        End If
+        ' The week that holds today, else the first.
+        lstWeeks.SelectedIndex = Math.Max(0, lstWeeks.Items.Cast(Of CalendarWeek)().ToList().FindIndex(Function(w) w.FirstDate <= Date.Today AndAlso Date.Today <= w.LastDate))
     End Sub
 
     Private Sub cmdPrevious_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrevious.Click

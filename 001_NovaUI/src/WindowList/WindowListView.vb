@@ -154,9 +154,10 @@ Namespace WindowList
       Try
         If mbChangeIntern = True Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
-        ' The red mark stays until the next rebuild recolours the items from ActiveWindow.
+        ' Activated once this event is over: Activate raises the MDI parent's MdiChildActivate, whose
+        ' rebuild replaces the items and recolours them from ActiveWindow.
         e.Item.ForeColor = Color.Red
-        DirectCast(e.Item.Tag, Form).BringToFront()
+        BeginInvoke(New MethodInvoker(AddressOf DirectCast(e.Item.Tag, Form).Activate))
       Catch ex As Exception
         Dim myExceptionHandler As New Utility.ExceptionHandler(ex)
         myExceptionHandler.Publish()

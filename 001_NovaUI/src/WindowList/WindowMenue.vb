@@ -214,7 +214,7 @@ Namespace WindowList
           Case MenuItem.Tag Is "UEBERLAPPEND"
             MDIForm.LayoutMdi(MdiLayout.Cascade)
           Case Else
-            DirectCast(MenuItem.Tag, Form).BringToFront()
+            DirectCast(MenuItem.Tag, Form).Activate()
         End Select
       Catch ex As Exception
         Dim myExceptionHandler As New Utility.ExceptionHandler(ex)

@@ -54,16 +54,20 @@ Public Class ControlTests
         Using form As New Form(), control As New HttpConnection()
             form.Controls.Add(control)
             form.Show()
-            Member(Of TextBox)(control, "txtProxyServer").Text = "proxy.example"
-            Assert.True(control.Check())
-            Member(Of TextBox)(control, "txtProxyServer").Text = "%%%"
-            Dim message As String = Nothing
-            WhenMessageBoxOpens(Sub(box, text)
-                                    message = text
-                                    box.Close()
-                                End Sub)
-            Assert.False(control.Check())
-            Assert.Contains("Falsche Angabe für [Proxy-Server]!", message)
+            For Each server In {"proxy.muster.local", "192.168.10.1"}
+                Member(Of TextBox)(control, "txtProxyServer").Text = server
+                Assert.True(control.Check())
+            Next
+            For Each server In {"%%%", "proxy muster"}
+                Member(Of TextBox)(control, "txtProxyServer").Text = server
+                Dim message As String = Nothing
+                WhenMessageBoxOpens(Sub(box, text)
+                                        message = text
+                                        box.Close()
+                                    End Sub)
+                Assert.False(control.Check())
+                Assert.Contains("Falsche Angabe für [Proxy-Server]!", message)
+            Next
         End Using
     End Sub
 
@@ -163,6 +167,14 @@ Public Class ControlTests
                 Assert.Equal(Color.FromArgb(56, 104, 172).ToArgb(), picture.GetPixel(2, 28).ToArgb())
                 Assert.True(picture.GetPixel(395, 28).R > 200)
             End Using
+            ' a strip repainted alone gets the colours of the whole bar
+            Dim painted = Function(clip As Rectangle) As Integer
+                              Using picture As New Bitmap(400, 30), g = Graphics.FromImage(picture)
+                                  GetType(Ueberschrift).GetMethod("OnPaintBackground", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(heading, {New PaintEventArgs(g, clip)})
+                                  Return picture.GetPixel(200, 28).ToArgb()
+                              End Using
+                          End Function
+            Assert.Equal(painted(New Rectangle(0, 0, 400, 30)), painted(New Rectangle(150, 0, 100, 30)))
         End Using
     End Sub
 

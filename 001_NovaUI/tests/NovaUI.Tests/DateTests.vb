@@ -101,24 +101,27 @@ Public Class DateTests
             AddHandler span.ValueChanged, Sub() changes += 1
             Find(Of DateTextBox)(span, "ZeitraumVonDateTextBox").Value = New Date(2025, 6, 1)
 
-            Dim listed As Integer
+            Dim listed As New List(Of Integer)
             WhenDialogOpens(Of CalendarWeekPicker)(Sub(picker)
                                                        Assert.Equal(2025, picker.Year)
                                                        Dim weeks = Find(Of ListBox)(picker, "lstWeeks")
-                                                       listed = weeks.Items.Count
-                                                       weeks.SelectedIndex = 2
+                                                       For Each shownYear In {2024, 2026, 2021}
+                                                           picker.Year = shownYear
+                                                           listed.Add(weeks.Items.Count)
+                                                       Next
+                                                       weeks.SelectedIndex = 0
                                                        Find(Of Button)(picker, "cmdOK").PerformClick()
                                                    End Sub)
             Find(Of Button)(span, "KwButton").PerformClick()
 
-            Assert.Equal(53, listed)
-            Assert.Equal(New Date(2025, 1, 13), span.Von.Value)
-            Assert.Equal(New Date(2025, 1, 19), span.Bis.Value)
+            Assert.Equal({52, 53, 52}, listed)
+            Assert.Equal(New Date(2021, 1, 4), span.Von.Value)
+            Assert.Equal(New Date(2021, 1, 10), span.Bis.Value)
             Assert.True(changes >= 2)
 
             WhenDialogOpens(Of CalendarWeekPicker)(Sub(picker) Find(Of Button)(picker, "cmdCancel").PerformClick())
             Find(Of Button)(span, "KwButton").PerformClick()
-            Assert.Equal(New Date(2025, 1, 13), span.Von.Value)
+            Assert.Equal(New Date(2021, 1, 4), span.Von.Value)
         End Using
     End Sub
 

@@ -91,6 +91,11 @@ Public Class SmallPartsTests
             Assert.Equal(New Date(2026, 1, 18), week.LastDate)
             Assert.Equal("KW 3 (12.01.2026 - 18.01.2026)", week.ToString())
             Assert.Equal(New Date(2025, 12, 29), New Dialog.CalendarWeek(2026, 1).FirstDate)
+            ' years whose 1 January lies in the previous year's last week, or in week 1
+            Assert.Equal(New Date(2021, 1, 4), New Dialog.CalendarWeek(2021, 1).FirstDate)
+            Assert.Equal(New Date(2022, 1, 3), New Dialog.CalendarWeek(2022, 1).FirstDate)
+            Assert.Equal(New Date(2024, 12, 30), New Dialog.CalendarWeek(2025, 1).FirstDate)
+            Assert.Equal(New Date(2026, 12, 28), New Dialog.CalendarWeek(2026, 53).FirstDate)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = previous
         End Try

@@ -83,6 +83,7 @@ Public Class WindowListTests
             Application.DoEvents()
             Assert.Empty(manager.MdiChildren)
             Assert.Empty(Titles(menu))
+            Assert.Empty(lv.Items)
             Assert.True(orders.IsDisposed)
         End Using
     End Sub
@@ -101,14 +102,19 @@ Public Class WindowListTests
             manager.OpenMdiChield(second, FormWindowState.Normal)
             Application.DoEvents()
 
+            ' the chosen window alone is checked in the menu and red in the list
+            Dim lv = Find(Of ListView)(listView, "lvWindow")
+            Dim marked = Function() As Form()
+                             Dim checkedForm = menu.DropDownItems.OfType(Of ToolStripMenuItem)().SelectMany(Function(g) g.DropDownItems.OfType(Of ToolStripMenuItem)()).Single(Function(i) i.Checked).Tag
+                             Return {main.ActiveMdiChild, CType(checkedForm, Form), CType(lv.Items.Cast(Of ListViewItem)().Single(Function(i) i.ForeColor = Color.Red).Tag, Form)}
+                         End Function
             ClickMenu(menu, "A")
             Application.DoEvents()
-            Assert.Same(first, main.ActiveMdiChild)
+            Assert.Equal({first, first, first}, marked())
 
-            Dim lv = Find(Of ListView)(listView, "lvWindow")
             lv.Items.Cast(Of ListViewItem)().First(Function(i) i.Tag Is second).Selected = True
             Application.DoEvents()
-            Assert.Same(second, main.ActiveMdiChild)
+            Assert.Equal({second, second, second}, marked())
         End Using
     End Sub
 

@@ -9,9 +9,9 @@ Public Class RadTextBox
     Public Overrides Sub Init(pType As Type)
         Dim lTextChanged As New EventHandler(AddressOf TextChanged)
 
-        ' Matched by a substring of FullName. The first type seen whose name contains this text
-        ' stays bound.
-        If pType.FullName.Contains("Telerik.WinControls.UI.RadTextBox") Then
+        ' Matched by the whole FullName, so RadTextBoxControl is not taken for it. The first type
+        ' seen with this name stays bound.
+        If pType.FullName = "Telerik.WinControls.UI.RadTextBox" Then
             mType = pType
             mEventMapping.Add(mType.GetEvent("TextChanged"), lTextChanged)
         End If

@@ -91,7 +91,7 @@ Namespace Nova.DBObject
 
         Public ReadOnly Property TableName As String
         Public ReadOnly Property PrimaryKey As String
-        Public Property DefaultSelect As String
+        Public ReadOnly Property DefaultSelect As String
 
         ''' <summary>
         ''' The key column, qualified with its table.

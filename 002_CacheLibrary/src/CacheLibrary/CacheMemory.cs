@@ -1,16 +1,20 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using PostSharp.Aspects;
 
 namespace CacheLibrary
 {
-    public class CacheMemory
+    public class CacheMemory : IEqualityComparer<object[]>
     {
-        public Dictionary<long, object> cached;
+        /// <summary>
+        /// Keyed by the argument values in their order; GetHash only gives the key's hash code.
+        /// </summary>
+        public Dictionary<object[], object> cached;
 
         /// <summary>
-        /// Sums argument hash codes, so order is ignored: (1, 2) and (2, 1) give the same key, as
-        /// do null and any value hashing to 0.
+        /// Sums argument hash codes, so order is ignored: (1, 2) and (2, 1) give the same hash, as
+        /// do null and any value hashing to 0. Equal hashes alone never make a hit.
         /// </summary>
         public long GetHash(Arguments args)
         {
@@ -25,8 +29,7 @@ namespace CacheLibrary
         }
 
         /// <summary>
-        /// Must match the Arguments overload exactly, or IsCached with plain values would miss
-        /// stored entries.
+        /// Must match the Arguments overload exactly.
         /// </summary>
         public long GetHash(params object[] args)
         {
@@ -41,7 +44,7 @@ namespace CacheLibrary
 
         public void CacheMethod(Arguments args, object data)
         {
-            long finalArg = GetHash(args);
+            object[] finalArg = args.ToArray();
             // A repeated key replaces the stored result instead of failing.
             if (!cached.ContainsKey(finalArg))
             {
@@ -58,7 +61,7 @@ namespace CacheLibrary
         /// </summary>
         public object GetCached(Arguments args)
         {
-            long finalArg = GetHash(args);
+            object[] finalArg = args.ToArray();
             if (cached.ContainsKey(finalArg))
             {
                 return cached[finalArg];
@@ -68,7 +71,7 @@ namespace CacheLibrary
 
         public bool IsCached(Arguments args)
         {
-            long finalArg = GetHash(args);
+            object[] finalArg = args.ToArray();
             bool isCached = cached.ContainsKey(finalArg);
             return isCached;
 
@@ -76,8 +79,7 @@ namespace CacheLibrary
 
         public bool IsCached(params object[] args)
         {
-            long finalArg = GetHash(args);
-            bool isCached = cached.ContainsKey(finalArg);
+            bool isCached = cached.ContainsKey(args);
             return isCached;
         }
 
@@ -85,9 +87,19 @@ namespace CacheLibrary
         {
             // The dictionary exists only after construction, so every instance starts with one
             // stored result.
-            cached = new Dictionary<long, object>();
+            cached = new Dictionary<object[], object>(this);
             CacheMethod(callerArgs, data);
 
+        }
+
+        bool IEqualityComparer<object[]>.Equals(object[] x, object[] y)
+        {
+            return x.SequenceEqual(y);
+        }
+
+        int IEqualityComparer<object[]>.GetHashCode(object[] args)
+        {
+            return GetHash(args).GetHashCode();
         }
 
     }

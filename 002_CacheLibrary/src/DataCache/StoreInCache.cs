@@ -45,10 +45,14 @@ namespace DataCache
         }
 
         /// <summary>
-        /// Runs after a skipped body too, rewriting the same value.
+        /// Runs after a skipped body too, rewriting the same value. A body that threw stores nothing.
         /// </summary>
         public override void OnExit(MethodExecutionArgs e)
         {
+            if (e.Exception != null)
+            {
+                return;
+            }
             CacheManager.UpdateCache(e.Method, e.Arguments, e.ReturnValue);
             if (e.FlowBehavior != FlowBehavior.Return)
             {

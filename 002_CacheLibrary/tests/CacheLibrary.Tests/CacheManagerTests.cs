@@ -13,6 +13,11 @@ namespace CacheLibrary.Tests
 
         public static int Compute(int a, int b) => a + b;
 
+        private static class Other
+        {
+            public static int Compute(int a, int b) => a * b;
+        }
+
         public CacheManagerTests()
         {
             CacheManager.ClearCache();
@@ -29,6 +34,10 @@ namespace CacheLibrary.Tests
             Assert.True(CacheManager.IsCached("Compute", Arguments.Create(new object[] { 1, 2 })));
             Assert.True(CacheManager.IsCached("Compute", 1, 2));
             Assert.False(CacheManager.IsCached(Method, 1, 5));
+            // reordered or hash-colliding arguments and a same-named method of another type miss
+            Assert.False(CacheManager.IsCached(Method, 2, 1));
+            Assert.False(CacheManager.IsCached(Method, 0, 3));
+            Assert.False(CacheManager.IsCached(typeof(Other).GetMethod(nameof(Compute)), 1, 2));
             Assert.Equal(3, CacheManager.GetCached(Method, Arguments.Create(new object[] { 1, 2 })));
 
             CacheManager.ClearCache();

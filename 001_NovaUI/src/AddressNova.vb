@@ -61,14 +61,14 @@ Public Class AddressNova
     Private Sub WebsiteLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLinkLabel.LinkClicked
         Cursor.Current = Cursors.WaitCursor
         ' Link holds the target and LinkText only the text shown. The two are set
-        ' independently, and Link stays Nothing until it is assigned.
-        Process.Start(Link)
+        ' independently, and a click does nothing until Link is assigned.
+        If Not String.IsNullOrEmpty(Link) Then Process.Start(Link)
     End Sub
 
     Private Sub EmailLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles EmailLinkLabel.LinkClicked
         Cursor.Current = Cursors.WaitCursor
-        ' Email is passed to the shell exactly as stored.
-        Process.Start(Email)
+        ' Email is passed to the shell exactly as stored, once it is assigned.
+        If Not String.IsNullOrEmpty(Email) Then Process.Start(Email)
     End Sub
 
     Private Sub LoadInfo()

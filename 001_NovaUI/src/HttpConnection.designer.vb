@@ -186,7 +186,7 @@ Partial Class HttpConnection
         Me.BalloonHelp.SetBalloonText(Me.nudProxyPort, "")
         Me.BalloonHelp.SetBalloonTitle(Me.nudProxyPort, "")
         Me.nudProxyPort.Location = New System.Drawing.Point(184, 0)
-        Me.nudProxyPort.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
+        Me.nudProxyPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nudProxyPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.nudProxyPort.Name = "nudProxyPort"
         Me.ChangeMonitorExtender.SetObserve(Me.nudProxyPort, True)

@@ -40,14 +40,12 @@ Public Class ListPosition
     ''' Position is zero-based and shown one-based: Position 4 with Count 10 gives "5/10". Only 0 of
     ''' 0 is shown as "0/0" rather than "1/0".
     ''' </summary>
-    Public ReadOnly Property ToString() As String
-        Get
-            If Position = 0 And Count = 0 Then
-                ToString = Position & "/" & Count
-            Else
-                ToString = Position + 1 & "/" & Count
-            End If
+    Public Overrides Function ToString() As String
+        If Position = 0 And Count = 0 Then
+            ToString = Position & "/" & Count
+        Else
+            ToString = Position + 1 & "/" & Count
+        End If
 
-        End Get
-    End Property
+    End Function
 End Class

@@ -95,6 +95,7 @@ Public Class PopUpDialog
         ' box.
         grpBT.DrawImage(bmpIcon, 1, 1, Me.picIcon.Width, Me.picIcon.Height)
         grpBT.Dispose()
+        bmpIcon.Dispose()
 
         Me.picIcon.Image = bmpTemp
 

@@ -135,8 +135,9 @@ Public Class Tools
 				strAfterKey = Right(strText, Len(strText) - nSelectionStart - nSelectionLength)
 				strBeforeKey = strBeforeKey & strAfterKey
 
-				If strBeforeKey.Length > 0 AndAlso (strBeforeKey.Substring(1) = "-" Or strBeforeKey.Substring(1) = "+") Then
-					nMinus = False
+				' A sign already standing before the caret is not counted and may not be typed again.
+				If nSelectionStart > 0 AndAlso (strBeforeKey.Substring(0, 1) = "-" Or strBeforeKey.Substring(0, 1) = "+") Then
+					nMinus = True
 				End If
 
 				' Only +, -, digits and the current decimal separator get past this point.
@@ -256,12 +257,16 @@ test1:
 	''' Gibt den Icon zur angegebenen Datei, Ordner oder Laufwerk als System.Drawing.Icon zurück
 	''' </summary>
 	Public Shared Function GetAssocIcon(ByVal FileOrDirectoryOrDrive As String, Optional ByVal Size As Nova.Tools.IconSize = Nova.Tools.IconSize.Small) As System.Drawing.Icon
+		Dim Handle As IntPtr
 		Try
-			' The shell handle is not destroyed here; the returned Icon wraps it.
-			Return System.Drawing.Icon.FromHandle(GetAssocIconHandle(FileOrDirectoryOrDrive, Size))
+			Handle = GetAssocIconHandle(FileOrDirectoryOrDrive, Size)
+			' The returned Icon is a copy, so Finally can destroy the shell handle.
+			Return CType(System.Drawing.Icon.FromHandle(Handle).Clone(), System.Drawing.Icon)
 		Catch ex As Exception
 			ex.Source = "NOVA.Tools.GetAssocIcon"
 			Throw
+		Finally
+			DestroyIcon(Handle)
 		End Try
 	End Function
 

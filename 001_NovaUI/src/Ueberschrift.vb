@@ -106,6 +106,10 @@ Public Class Ueberschrift
         e.Graphics.DrawString(Caption, fnt, System.Drawing.Brushes.White,
            New PointF(0, 0))
 
+        fnt.Dispose()
+        b.Dispose()
+        b2.Dispose()
+
     End Sub
 #End Region
 

@@ -150,10 +150,11 @@ Public Class WindowManager
     OpenMdiChield(pfrmMdiChild, System.Windows.Forms.FormWindowState.Maximized)
   End Sub
   ''' <summary>
-  ''' The new window takes the active window's state, or Maximized when no window is active.
+  ''' The new window takes the active window's state when asked to, else or when no window is
+  ''' active Maximized.
   ''' </summary>
   Public Sub OpenMdiChield(ByVal pfrmMdiChild As Form, ByVal pGetWindowStateFromActiveWindow As Boolean)
-    If ActiveWindow Is Nothing Then
+    If ActiveWindow Is Nothing OrElse Not pGetWindowStateFromActiveWindow Then
       OpenMdiChield(pfrmMdiChild, System.Windows.Forms.FormWindowState.Maximized)
     Else
       OpenMdiChield(pfrmMdiChild, ActiveWindow.WindowState)

@@ -106,7 +106,7 @@ Namespace Nova.DBObject
             If refresh Then Me.Refresh() Else mRow.AcceptChanges()
         End Sub
 
-        Public Sub Delete()
+        Public Sub Delete(context As IDeleteContext)
             Dim command As IDbCommand = mDataFactory.GetCommand("DELETE FROM " & mMapping.TableName & " WHERE " & mMapping.PrimaryKey & " = @ID")
             Nova.Utility.DataFactory.AddParameter(command, "@ID", ID)
             mDataFactory.Execute(command)

@@ -6,6 +6,9 @@ Public Class NovaWebBrowser
 
     Public Sub New()
 
+        ' This call is required by the designer.
+        InitializeComponent()
+
         ' DesignMode is not yet known inside a constructor, so the LicenseManager check is what
         ' keeps the designer from writing the registry.
         If DesignMode = False AndAlso LicenseManager.UsageMode <> LicenseUsageMode.Designtime Then

@@ -33,7 +33,7 @@ Public Class StatusPanel
     ''' </summary>
     ''' <value>Boolean</value>
     ''' <returns>Boolean</returns>
-    <DefaultValue(True)>
+    <DefaultValue(False)>
     Public Property ShowProgress() As Boolean
         Get
             Return mbShowProgress
@@ -162,6 +162,7 @@ Public Class StatusPanel
         ' caption text.
         lobjBrush = New Drawing2D.LinearGradientBrush(lrctargetrect, Color.FromArgb(255, 100, 100, 100), Color.FromArgb(255, 191, 191, 191), Drawing2D.LinearGradientMode.ForwardDiagonal)
         e.Graphics.FillRectangle(lobjBrush, lrctargetrect)
+        lobjBrush.Dispose()
 
     End Sub
 

@@ -54,13 +54,15 @@ Public Class CalendarWeek
         ' A year outside 1 to 9999 throws here. The week is not checked, so week 0 or 60 gives
         ' dates outside the year.
         Dim firstDayOfYear As DateTime = New DateTime(year, 1, 1)
-        ' DayOfWeek counts Sunday as 0, so the offset lies between -6 and +6.
+        ' DayOfWeek counts Sunday as 0, so the offset lies between -6 and +6. A positive offset is
+        ' taken a week back, so the start day found begins the week that holds Jan 1.
         Dim daysOffset As Integer = CInt(cultInfo.DateTimeFormat.FirstDayOfWeek) - CInt(firstDayOfYear.DayOfWeek)
+        If daysOffset > 0 Then daysOffset -= 7
         Dim firstWeekDay As DateTime = firstDayOfYear.AddDays(daysOffset)
         Dim firstWeek As Integer = cultInfo.Calendar.GetWeekOfYear(firstDayOfYear, cultInfo.DateTimeFormat.CalendarWeekRule, cultInfo.DateTimeFormat.FirstDayOfWeek)
-        ' Week 1 starts at the start day found when Jan 1 lies in the previous year's last week, and
-        ' one week earlier when Jan 1 is in week 1 or the start day lies after Jan 1.
-        If (firstWeek <= 1 OrElse firstWeekDay > firstDayOfYear) Then
+        ' Week 1 starts at the start day found when Jan 1 is in week 1, and one week later when Jan 1
+        ' lies in the previous year's last week.
+        If (firstWeek <= 1) Then
             week = week - 1
         End If
         Return firstWeekDay.AddDays(week * 7)

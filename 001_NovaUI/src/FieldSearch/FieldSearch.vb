@@ -231,9 +231,9 @@ Namespace FieldSearch
             Dim ReturnValue As String = ""
             Dim strValue As String
 
-            ' Escapes LIKE wildcards and doubles quotes for the literal. For example, "50%"
-            ' becomes "50[%]" and "O'Brien" becomes "O''Brien".
-            strValue = mValue.ToString.Replace("%", "[%]").Replace("*", "[*]").Replace("'", "''")
+            ' Escapes LIKE wildcards and brackets and doubles quotes for the literal. For example,
+            ' "50%" becomes "50[%]", "[A]" becomes "[[]A[]]" and "O'Brien" becomes "O''Brien".
+            strValue = System.Text.RegularExpressions.Regex.Replace(mValue.ToString, "[\[\]%*]", "[$0]").Replace("'", "''")
 
             Select Case menComparing
                 Case ComparingID.WholeField
@@ -274,6 +274,7 @@ Namespace FieldSearch
                     ' Returns True only when the handler leaves Cancel unset. The handler's Cancel
                     ' is kept for the caller.
                     If Not e.Cancel Then Return True
+                    e = Nothing
                 End If
             Next
 

@@ -303,7 +303,7 @@ Public MustInherit Class FieldSearchExtenderBase
                     If FieldSearchFormOwner Is Nothing Then
                         FieldSearchForm.Show()
                     Else
-                        FieldSearchForm.Show()
+                        FieldSearchForm.Show(FieldSearchFormOwner)
                     End If
                 End If
                 FieldSearchForm.BringToFront()

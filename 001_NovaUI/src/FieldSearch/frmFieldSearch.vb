@@ -46,12 +46,14 @@ Public Class frmFieldSearch
     End Sub
 
     ''' <summary>
-    ''' Closing is always cancelled and turned into Hide, so the same instance and its entered text
-    ''' survive to be shown again.
+    ''' Closing by the user is cancelled and turned into Hide, so the same instance and its entered
+    ''' text survive to be shown again. Any other close, such as the program's exit, goes ahead.
     ''' </summary>
     Private Sub frmFieldSearch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        e.Cancel = True
-        MyClass.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            MyClass.Hide()
+        End If
     End Sub
 
     Private Sub frmFieldSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -55,6 +55,11 @@ Public Class ctlLegende
 		Dim nDescrMaxLen As Integer
 		Dim nLeft As Integer
 
+		' The labels of a legend set before are removed first.
+		Do While Me.Controls.Count > 0
+			Me.Controls(0).Dispose()
+		Loop
+
 		' An empty legend adds no labels, keeps the current size and raises no size event.
 		If Legend.Entries.Count > 0 Then
 

@@ -152,7 +152,8 @@ Namespace WindowList
 
     Private Sub lvWindow_ItemSelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) Handles lvWindow.ItemSelectionChanged
       Try
-        If mbChangeIntern = True Then Exit Sub
+        ' The item left by the selection raises this event too, and is skipped.
+        If mbChangeIntern = True OrElse Not e.IsSelected Then Exit Sub
         Cursor.Current = Cursors.WaitCursor
         ' Activated once this event is over: Activate raises the MDI parent's MdiChildActivate, whose
         ' rebuild replaces the items and recolours them from ActiveWindow.

@@ -166,7 +166,9 @@ Namespace WindowList
         If (GroupItem.Tag IsNot Nothing) Then RemoveHandler GroupItem.Click, AddressOf MenuItemClick
         If TypeOf GroupItem Is ToolStripMenuItem Then
           For Each MenuItem As ToolStripItem In DirectCast(GroupItem, ToolStripMenuItem).DropDownItems
-            RemoveHandler GroupItem.Click, AddressOf MenuItemClick
+            RemoveHandler MenuItem.Click, AddressOf MenuItemClick
+            ' The window's icon bitmap was made for this item alone.
+            If MenuItem.Image IsNot Nothing Then MenuItem.Image.Dispose()
           Next
         End If
       Next

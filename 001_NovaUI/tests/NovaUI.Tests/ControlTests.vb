@@ -186,6 +186,7 @@ Public Class ControlTests
             emulation.DeleteValue(program, False)
         End Using
         Using browser As New NovaWebBrowser()
+            Assert.True(browser.ScriptErrorsSuppressed)
             Using emulation = Registry.CurrentUser.OpenSubKey(key)
                 Assert.Equal(If(browser.Version.Major >= 11, 11001, 7000), CInt(emulation.GetValue(program)))
             End Using

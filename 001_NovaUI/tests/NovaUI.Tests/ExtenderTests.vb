@@ -125,6 +125,11 @@ Public Class ExtenderTests
             locker.StartLock = ControlLockExtender.LockID.Locked
             Assert.False(locker.ControlsEnabled)
             Assert.True(box.ReadOnly)
+            ' a grid marked off and on again keeps its permissions
+            locker.SetLock(grid, False)
+            locker.SetLock(grid, True)
+            locker.EnableControls()
+            Assert.True(grid.AllowAddNew)
             Assert.False(locker.GetLock(New TextBox()))
             Assert.False(CType(locker, ComponentModel.IExtenderProvider).CanExtend(New ComponentModel.Component()))
         End Using
@@ -177,6 +182,11 @@ Public Class ExtenderTests
         search.Value = "Sch"
         search.Search()
         Assert.Equal(1, noResults)
+
+        ' brackets are searched for as they are
+        search.Value = "[Sch]"
+        search.Search()
+        Assert.Equal(2, noResults)
     End Sub
 
     <Fact>
@@ -229,6 +239,11 @@ Public Class ExtenderTests
             window.Close()
             Assert.False(window.Visible)
             Assert.False(window.IsDisposed)
+
+            ' the program's exit is not held up
+            Dim exiting As New FormClosingEventArgs(CloseReason.ApplicationExitCall, False)
+            GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(window, {exiting})
+            Assert.False(exiting.Cancel)
         End Using
     End Sub
 

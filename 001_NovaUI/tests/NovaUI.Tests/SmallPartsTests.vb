@@ -96,6 +96,12 @@ Public Class SmallPartsTests
             Assert.Equal(New Date(2022, 1, 3), New Dialog.CalendarWeek(2022, 1).FirstDate)
             Assert.Equal(New Date(2024, 12, 30), New Dialog.CalendarWeek(2025, 1).FirstDate)
             Assert.Equal(New Date(2026, 12, 28), New Dialog.CalendarWeek(2026, 53).FirstDate)
+            Assert.Equal(New Date(2023, 1, 2), New Dialog.CalendarWeek(2023, 1).FirstDate)
+            ' with week 1 holding 1 January, in a year starting on a Sunday
+            Dim firstDayRule As New Globalization.CultureInfo("de-DE")
+            firstDayRule.DateTimeFormat.CalendarWeekRule = Globalization.CalendarWeekRule.FirstDay
+            Threading.Thread.CurrentThread.CurrentCulture = firstDayRule
+            Assert.Equal(New Date(2022, 12, 26), New Dialog.CalendarWeek(2023, 1).FirstDate)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = previous
         End Try

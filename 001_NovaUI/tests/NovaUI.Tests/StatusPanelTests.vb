@@ -6,6 +6,7 @@ Public Class StatusPanelTests
     Public Sub RunningShowsProgressAndIdleResets()
         Using panel As New StatusPanel()
             panel.ShowProgress = True
+            Assert.True(ComponentModel.TypeDescriptor.GetProperties(panel)("ShowProgress").ShouldSerializeValue(panel))
             panel.Status = StatusPanel.StatusID.Running
             panel.Progress = 40
             Assert.Equal("Wird ausgeführt (40%)", Find(Of Label)(panel, "lblStatus").Text)

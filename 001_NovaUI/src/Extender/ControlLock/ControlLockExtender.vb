@@ -243,7 +243,8 @@ Namespace Extender.ControlLock
             l_pi = pObject.GetType.GetProperty("AllowUpdateOnBlur")
             lGridSettings.Add("AllowUpdateOnBlur", CBool(l_pi.GetValue(pObject, Nothing)))
 
-            mGridSettings.Add(pObject, lGridSettings)
+            ' Kept from the first mark, so a grid marked again, while locked, keeps its permissions.
+            If Not mGridSettings.ContainsKey(pObject) Then mGridSettings.Add(pObject, lGridSettings)
 
         End Sub
 

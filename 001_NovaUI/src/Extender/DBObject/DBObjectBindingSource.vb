@@ -396,7 +396,7 @@ Namespace Extender.DBObject
       End If
       ' The view row is removed only after the database delete returns. If the delete throws, the
       ' view stays as it was.
-      mObject.Delete()
+      mObject.Delete(pDeleteContext)
       DataSource.Delete(mBindingSource.Position)
       Application.DoEvents()
     End Sub

@@ -150,8 +150,8 @@ Public Class WindowManager
     OpenMdiChield(pfrmMdiChild, System.Windows.Forms.FormWindowState.Maximized)
   End Sub
   ''' <summary>
-  ''' The new window takes the active window's state when asked to, else or when no window is
-  ''' active Maximized.
+  ''' The new window takes the active window's state when asked to and a window is active, else
+  ''' it opens Maximized.
   ''' </summary>
   Public Sub OpenMdiChield(ByVal pfrmMdiChild As Form, ByVal pGetWindowStateFromActiveWindow As Boolean)
     If ActiveWindow Is Nothing OrElse Not pGetWindowStateFromActiveWindow Then

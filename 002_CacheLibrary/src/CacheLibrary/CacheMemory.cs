@@ -18,13 +18,13 @@ namespace CacheLibrary
         /// </summary>
         public long GetHash(Arguments args)
         {
-            long finalArg = 0;
+            long hash = 0;
             for (int i = 0; i < args.Count; i++)
             {
                 object obj = args.GetArgument(i);
-                finalArg += obj != null ? obj.GetHashCode() : 0;
+                hash += obj != null ? obj.GetHashCode() : 0;
             }
-            return finalArg;
+            return hash;
 
         }
 
@@ -33,26 +33,26 @@ namespace CacheLibrary
         /// </summary>
         public long GetHash(params object[] args)
         {
-            long finalArg = 0;
+            long hash = 0;
             for (int i = 0; i < args.Length; i++)
             {
                 object obj = args[i];
-                finalArg += obj != null ? obj.GetHashCode() : 0;
+                hash += obj != null ? obj.GetHashCode() : 0;
             }
-            return finalArg;
+            return hash;
         }
 
         public void CacheMethod(Arguments args, object data)
         {
-            object[] finalArg = args.ToArray();
+            object[] key = args.ToArray();
             // A repeated key replaces the stored result instead of failing.
-            if (!cached.ContainsKey(finalArg))
+            if (!cached.ContainsKey(key))
             {
-                cached.Add(finalArg, data);
+                cached.Add(key, data);
             }
             else
             {
-                cached[finalArg] = data;
+                cached[key] = data;
             }
         }
 
@@ -61,26 +61,23 @@ namespace CacheLibrary
         /// </summary>
         public object GetCached(Arguments args)
         {
-            object[] finalArg = args.ToArray();
-            if (cached.ContainsKey(finalArg))
+            object[] key = args.ToArray();
+            if (cached.ContainsKey(key))
             {
-                return cached[finalArg];
+                return cached[key];
             }
             else throw new System.Exception("Specific method call is not cached.");
         }
 
         public bool IsCached(Arguments args)
         {
-            object[] finalArg = args.ToArray();
-            bool isCached = cached.ContainsKey(finalArg);
-            return isCached;
+            return cached.ContainsKey(args.ToArray());
 
         }
 
         public bool IsCached(params object[] args)
         {
-            bool isCached = cached.ContainsKey(args);
-            return isCached;
+            return cached.ContainsKey(args);
         }
 
         public CacheMemory(Arguments callerArgs, object data)

@@ -2,11 +2,11 @@ Imports Nova.Tools
 
 Partial Public Class BaseDialog
 
-  Private Sub frmNOVA_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+  Private Sub BaseDialog_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
     Me.Cursor = Cursors.Default
   End Sub
 
-  Private Sub frmNOVA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub BaseDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Dim autInfo As System.Reflection.Assembly
     Dim myFVI As FileVersionInfo
 

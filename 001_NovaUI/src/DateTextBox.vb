@@ -154,8 +154,8 @@ Partial Public Class DateTextBox
         Catch ex As Exception
             ' Exceptions are published, not rethrown, so a failing parse never escapes the
             ' TextChanged event.
-            Dim excptionHandling As New Utility.ExceptionHandler(ex)
-            excptionHandling.Publish()
+            Dim exceptionHandling As New Utility.ExceptionHandler(ex)
+            exceptionHandling.Publish()
         Finally
             mbChangeIntern = False
         End Try
@@ -376,7 +376,7 @@ Partial Public Class DateTextBox
             ' the sign and both separators, so "+5.." gives 5.
             If strTextBoxText.EndsWith(mstrDateSeparator & mstrDateSeparator) AndAlso Integer.TryParse(strTextBoxText.Substring(1, strTextBoxText.Length - 3), intAddNumber) Then
                 ' With day-first patterns "+5.." means months and "+5" means days. With
-                ' month-first patterns the meanings are swapped, as the branch at 488 shows.
+                ' month-first patterns the meanings are swapped, as in the bare-number branch below.
                 Select Case menDatePattern
                     Case DatePatternID.ddMM
                         If strTextBoxText.StartsWith("+") Then

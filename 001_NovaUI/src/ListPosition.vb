@@ -15,9 +15,8 @@ Public Class ListPosition
     Public Shared Function ImplementsIListPosition(ByVal pObject As Object) As Boolean
         If pObject Is Nothing Then Return False
         Dim types As Type() = pObject.GetType().GetInterfaces()
-        Dim e As Integer = 0
-        For e = 0 To types.Length - 1
-            If types(e).Equals(GetType(IListPosition)) = True Then
+        For i As Integer = 0 To types.Length - 1
+            If types(i).Equals(GetType(IListPosition)) Then
                 Return True
             End If
         Next

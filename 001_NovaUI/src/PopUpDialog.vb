@@ -106,7 +106,7 @@ Public Class PopUpDialog
 #End Region
 
 #Region " Event Handlers "
-    Private Sub frmNovaPopUp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PopUpDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Keeps the pop-up above other windows while the parent loads.
         Me.BringToFront()
     End Sub

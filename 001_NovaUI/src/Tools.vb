@@ -38,14 +38,14 @@ Public Class Tools
 	Public Shared Function GetForm(ByVal pControl As Control) As Form
 		' Walks up the Parent chain and returns the first Form found, so the innermost form wins.
 		' Returns Nothing if the input is Nothing or no form is found.
-		Dim btn As Control
+		Dim ctl As Control
 
-		btn = pControl
-		While Not btn Is Nothing
-			If TypeOf btn Is Form Then
-				Return btn
+		ctl = pControl
+		While Not ctl Is Nothing
+			If TypeOf ctl Is Form Then
+				Return ctl
 			End If
-			btn = btn.Parent
+			ctl = ctl.Parent
 		End While
 		Return Nothing
 	End Function

@@ -68,17 +68,17 @@ Public Class Datespan
         RaiseEvent ValueChanged(Me, New EventArgs())
     End Sub
 
-    Private Sub cmdKW_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KwButton.Click
-        Using dig As New Dialog.CalendarWeekPicker()
+    Private Sub KwButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles KwButton.Click
+        Using dlg As New Dialog.CalendarWeekPicker()
             ' With no from date, the picker keeps its own starting year.
             If Me.ZeitraumVonDateTextBox.ValueNullable IsNot Nothing Then
-                dig.Year = Me.ZeitraumVonDateTextBox.Value.Year
+                dlg.Year = Me.ZeitraumVonDateTextBox.Value.Year
             End If
-            dig.ShowDialog(Me)
+            dlg.ShowDialog(Me)
             ' On cancel, both dates stay as they were.
-            If dig.DialogResult = Windows.Forms.DialogResult.OK Then
-                Me.ZeitraumVonDateTextBox.Value = dig.CalendarWeek.FirstDate
-                Me.ZeitraumBisDateTextBox.Value = dig.CalendarWeek.LastDate
+            If dlg.DialogResult = Windows.Forms.DialogResult.OK Then
+                Me.ZeitraumVonDateTextBox.Value = dlg.CalendarWeek.FirstDate
+                Me.ZeitraumBisDateTextBox.Value = dlg.CalendarWeek.LastDate
             End If
         End Using
     End Sub

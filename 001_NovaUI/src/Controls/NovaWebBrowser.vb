@@ -34,12 +34,12 @@ Public Class NovaWebBrowser
         End If
 
         ' This key is per user, is created if absent, and holds one value per exe name.
-        Using strWBER As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION")
-            Dim objWBER As Object = strWBER.GetValue(AppName)
+        Using keyWBER As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Internet Explorer\Main\FeatureControl\FEATURE_BROWSER_EMULATION")
+            Dim objWBER As Object = keyWBER.GetValue(AppName)
 
             ' Writes only when the entry is missing or holds a different value.
             If objWBER Is Nothing OrElse CInt(objWBER) <> IE_Version_target Then
-                strWBER.SetValue(AppName, IE_Version_target, RegistryValueKind.DWord)
+                keyWBER.SetValue(AppName, IE_Version_target, RegistryValueKind.DWord)
             End If
         End Using
     End Sub

@@ -232,9 +232,9 @@ Public MustInherit Class FieldSearchExtenderBase
 
     <ExtenderProvidedProperty(), Editor(GetType(System.Drawing.Design.UITypeEditor), GetType(System.Drawing.Design.UITypeEditor)), Category("QuickSearch"), Description("Control, dessen Text-Eigenschaft die Bezeichnung für die Control enthält" & vbCrLf & "Die Bezeichnung wird in der Caption des Suchfensters verwendet.")> Public Function GetControlForCaption(ByVal target As Control) As Control
         Try
-            Dim m_Control As Control = Nothing
-            If _controlForCaption.TryGetValue(target, m_Control) Then
-                Return m_Control
+            Dim lControl As Control = Nothing
+            If _controlForCaption.TryGetValue(target, lControl) Then
+                Return lControl
             Else
                 Return Nothing
             End If
@@ -255,9 +255,9 @@ Public MustInherit Class FieldSearchExtenderBase
 
     <ExtenderProvidedProperty(), Editor(GetType(System.Drawing.Design.UITypeEditor), GetType(System.Drawing.Design.UITypeEditor)), Category("QuickSearch"), Description("Control, dessen Text-Eigenschaft die Bezeichnung für die Control enthält" & vbCrLf & "Die Bezeichnung wird in der Caption des Suchfensters verwendet.")> Public Function GetCaption(ByVal target As Control) As String
         Try
-            Dim m_Caption As String = Nothing
-            If _caption.TryGetValue(target, m_Caption) Then
-                Return m_Caption
+            Dim lCaption As String = Nothing
+            If _caption.TryGetValue(target, lCaption) Then
+                Return lCaption
             Else
                 Return Nothing
             End If
@@ -329,16 +329,16 @@ Public MustInherit Class FieldSearchExtenderBase
     ''' Whitespace-only values count as missing.
     ''' </summary>
     Public Function GetEffectiveCaption(control As Control) As String
-        Dim m_Caption As String = GetCaption(control)
-        If String.IsNullOrWhiteSpace(m_Caption) Then
-            Dim m_ControlForCaption As Control = GetControlForCaption(control)
-            If m_ControlForCaption Is Nothing OrElse String.IsNullOrWhiteSpace(m_ControlForCaption.Text) Then
+        Dim lCaption As String = GetCaption(control)
+        If String.IsNullOrWhiteSpace(lCaption) Then
+            Dim lControlForCaption As Control = GetControlForCaption(control)
+            If lControlForCaption Is Nothing OrElse String.IsNullOrWhiteSpace(lControlForCaption.Text) Then
                 Return GetColumnName(control)
             Else
-                Return m_ControlForCaption.Text
+                Return lControlForCaption.Text
             End If
         Else
-            Return m_Caption
+            Return lCaption
         End If
     End Function
 #End Region
@@ -356,11 +356,11 @@ Public MustInherit Class FieldSearchExtenderBase
     ''' Re-raised with this extender as sender, so form code only subscribes here, not to the
     ''' FieldSearch instance.
     ''' </summary>
-    Private Sub mFieldSearch_NoResults(ByVal sender As Object, ByVal e As FieldSearchNoResultsEventArgs) Handles _fieldSearch.NoResults
+    Private Sub _fieldSearch_NoResults(ByVal sender As Object, ByVal e As FieldSearchNoResultsEventArgs) Handles _fieldSearch.NoResults
         RaiseEvent NoResults(Me, e)
     End Sub
 
-    Private Sub mFieldSearch_RowFound(ByVal sender As Object, ByVal e As FieldSearchRowFoundEventArgs) Handles _fieldSearch.RowFound
+    Private Sub _fieldSearch_RowFound(ByVal sender As Object, ByVal e As FieldSearchRowFoundEventArgs) Handles _fieldSearch.RowFound
         RaiseEvent RowFound(Me, e)
     End Sub
 End Class

@@ -49,7 +49,7 @@ Public Class ctlLegende
 	''' </summary>
 	Private Sub CreateLabels()
 		Dim lblNew As Label
-		Dim lblMaxLabel As Label = Nothing
+		Dim lblDescription As Label = Nothing
 		Dim nCount As Integer
 		Dim nTop As Integer
 		Dim nDescrMaxLen As Integer
@@ -82,20 +82,20 @@ Public Class ctlLegende
 				lblNew.Text = oEntry.Sampletext
 				Me.Controls.Add(lblNew)
 
-				lblMaxLabel = New Label
-				lblMaxLabel.AutoSize = True
+				lblDescription = New Label
+				lblDescription.AutoSize = True
 				' The description starts 6 px right of the sample label, which keeps its default
 				' width because AutoSize is off.
-				lblMaxLabel.Location = New Point(12 + lblNew.Width + 6, nTop)
-				lblMaxLabel.TextAlign = ContentAlignment.MiddleLeft
-				lblMaxLabel.Text = oEntry.Description
-				lblMaxLabel.Name = oEntry.Sampletext & nCount & "Beschreibung"
+				lblDescription.Location = New Point(12 + lblNew.Width + 6, nTop)
+				lblDescription.TextAlign = ContentAlignment.MiddleLeft
+				lblDescription.Text = oEntry.Description
+				lblDescription.Name = oEntry.Sampletext & nCount & "Beschreibung"
 
 				' Control hinzufügen
-				Me.Controls.Add(lblMaxLabel)
+				Me.Controls.Add(lblDescription)
 
-				If lblMaxLabel.Width > nDescrMaxLen Then
-					nDescrMaxLen = lblMaxLabel.Width
+				If lblDescription.Width > nDescrMaxLen Then
+					nDescrMaxLen = lblDescription.Width
 				End If
 
 				' Leerzeile zwischen den Einträgen
@@ -106,7 +106,7 @@ Public Class ctlLegende
 			nLeft = 10
 			' Width reaches the widest description plus a 10 px margin. Height is 20 px per entry
 			' plus 20, so 3 entries give 80.
-			Me.Size = New Size(nLeft + lblMaxLabel.Location.X + nDescrMaxLen, (Legend.Entries.Count * 20) + 20)
+			Me.Size = New Size(nLeft + lblDescription.Location.X + nDescrMaxLen, (Legend.Entries.Count * 20) + 20)
 			Me.Size = New Size(Width, Height)
 			RaiseEvent ControlSizeChanged(Me, New EventArgs)
 

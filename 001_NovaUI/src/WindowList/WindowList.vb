@@ -30,8 +30,8 @@ Public Class WindowList
 	Public Shared Function ImplementsIWindowList(ByVal pType As Type) As Boolean
 		' GetInterfaces includes inherited interfaces, so subclasses of an implementing form also
 		' match.
-		For Each lTmp As Type In pType.GetInterfaces()
-			If lTmp.Equals(GetType(IWindowList)) Then
+		For Each lInterface As Type In pType.GetInterfaces()
+			If lInterface.Equals(GetType(IWindowList)) Then
 				Return True
 			End If
 		Next

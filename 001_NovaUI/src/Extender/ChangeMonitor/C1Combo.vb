@@ -11,13 +11,13 @@ Public Class C1Combo
     End Sub
 
     Public Overrides Sub Init(pType As Type)
-        Dim lSelectedIndexChanged As New EventHandler(AddressOf SelectedValueChanged)
+        Dim lSelectedValueChanged As New EventHandler(AddressOf SelectedValueChanged)
 
         ' Matched by a substring of the full name. The first matching type that is seen stays
         ' bound.
         If pType.FullName.Contains("C1.Win.C1List.C1Combo") Then
             mType = pType
-            mEventMapping.Add(mType.GetEvent("SelectedValueChanged"), lSelectedIndexChanged)
+            mEventMapping.Add(mType.GetEvent("SelectedValueChanged"), lSelectedValueChanged)
         End If
     End Sub
 

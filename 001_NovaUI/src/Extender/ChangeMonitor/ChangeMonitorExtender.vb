@@ -49,7 +49,7 @@ Public Class ChangeMonitorExtender
     Public Sub New()
         ' Replaces the collection from the field initializer with fresh descriptors that point at
         ' this extender.
-        SetDefaulControls()
+        SetDefaultControls()
         'Dieser Aufruf ist für den Komponenten-Designer erforderlich.
         InitializeComponent()
     End Sub
@@ -129,7 +129,7 @@ Public Class ChangeMonitorExtender
         RaiseEvent Changed(Me, New ChangedEventArgs(pCtrl))
     End Sub
 
-    Private Sub SetDefaulControls()
+    Private Sub SetDefaultControls()
         mControls = ControlCollection.GetDefaultControls
         For Each wControl As Control In mControls
             wControl.ChangeMonitor = Me
@@ -160,8 +160,8 @@ Public Class ChangeMonitorExtender
         End If
 
         Dim wInterfaces() As Type = pObject.GetType().GetInterfaces()
-        For Each wIntertface As Type In wInterfaces
-            If wIntertface.Equals(pInterface) Then
+        For Each wInterface As Type In wInterfaces
+            If wInterface.Equals(pInterface) Then
                 Return True
             End If
         Next

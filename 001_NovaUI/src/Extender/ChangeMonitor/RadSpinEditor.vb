@@ -7,17 +7,16 @@ Public Class RadSpinEditor
     End Sub
 
     Public Overrides Sub Init(pType As Type)
-        Dim lCheckStateChanged As New EventHandler(AddressOf CheckStateChanged)
+        Dim lValueChanged As New EventHandler(AddressOf ValueChanged)
 
         If pType.FullName.Contains("Telerik.WinControls.UI.RadSpinEditor") Then
             mType = pType
-            ' ValueChanged is attached to the handler named CheckStateChanged, so any value change
-            ' marks the screen as changed.
-            mEventMapping.Add(mType.GetEvent("ValueChanged"), lCheckStateChanged)
+            ' Any value change marks the screen as changed.
+            mEventMapping.Add(mType.GetEvent("ValueChanged"), lValueChanged)
         End If
     End Sub
 
-    Public Sub CheckStateChanged(sender As Object, e As EventArgs)
+    Public Sub ValueChanged(sender As Object, e As EventArgs)
         ChangeMonitor.SetChangeState(sender)
     End Sub
 End Class

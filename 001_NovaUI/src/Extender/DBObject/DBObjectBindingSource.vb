@@ -356,8 +356,8 @@ Namespace Extender.DBObject
         ' longer matches the filter stays in the view.
         UpdateRowFilter(mObject.ID)
         CType(mSingleSelectCommand.Parameters.Item(0), IDbDataParameter).Value = mObject.ID
-        Dim pLoadedRow As DataRow = LoadSourceTableRowFromDB()
-        UpdateRow(rowView.Row, pLoadedRow, blackListFieldName)
+        Dim loadedRow As DataRow = LoadSourceTableRowFromDB()
+        UpdateRow(rowView.Row, loadedRow, blackListFieldName)
         mBindingSource.EndEdit()
         ' After EndEdit the row may sit at another index because of sort or filter. Its index is
         ' looked up again so the position follows the saved row.
@@ -463,8 +463,8 @@ Namespace Extender.DBObject
                             "Neue DBObjects müssen mit DBObjectBindingSource.AddNew / DBObjectBindingSource.Update angelget werden")
       End If
       CType(mSingleSelectCommand.Parameters.Item(0), IDbDataParameter).Value = mObject.ID
-      Dim pLoadedRow As DataRow = LoadSourceTableRowFromDB()
-      UpdateRow(DataSource(mBindingSource.Position).Row, pLoadedRow, Nothing)
+      Dim loadedRow As DataRow = LoadSourceTableRowFromDB()
+      UpdateRow(DataSource(mBindingSource.Position).Row, loadedRow, Nothing)
     End Sub
 
 #Region "Navigation"
@@ -502,8 +502,8 @@ Namespace Extender.DBObject
         mbChangeIntern = True
         Dim rowView As DataRowView = CType(mBindingSource.AddNew, DataRowView)
         CType(mSingleSelectCommand.Parameters.Item(0), IDbDataParameter).Value = pObject.ID
-        Dim pLoadedRow As DataRow = LoadSourceTableRowFromDB()
-        UpdateRow(rowView.Row, pLoadedRow, blackListFieldNames)
+        Dim loadedRow As DataRow = LoadSourceTableRowFromDB()
+        UpdateRow(rowView.Row, loadedRow, blackListFieldNames)
         mBindingSource.EndEdit()
         Dim index As Integer = CType(DataSource, IList).IndexOf(rowView)
         If mBindingSource.Position <> index Then
@@ -640,11 +640,11 @@ Namespace Extender.DBObject
       ' Upper-cased copy so keywords match in any case. Positions found in it are applied to the
       ' original string.
       Dim strSQL As String = pstrSQL.ToUpper
-      For intCount1 As Integer = 0 To pstrSQL.Length - 1
-        If strSQL.Chars(intCount1) = "(" Then intBraketCounter = intBraketCounter + 1
-        If strSQL.Chars(intCount1) = ")" Then intBraketCounter = intBraketCounter - 1
+      For intIndex As Integer = 0 To pstrSQL.Length - 1
+        If strSQL.Chars(intIndex) = "(" Then intBraketCounter = intBraketCounter + 1
+        If strSQL.Chars(intIndex) = ")" Then intBraketCounter = intBraketCounter - 1
         If intBraketCounter = 0 Then
-          If strSQL.Substring(intCount1).StartsWith(pstrKeyword) Then Return intCount1
+          If strSQL.Substring(intIndex).StartsWith(pstrKeyword) Then Return intIndex
         End If
       Next
       Return -1

@@ -14,7 +14,7 @@ Public Class ExceptionHandlerDialog
         ' Set after InitializeComponent, which creates txtMessage and fills it with the
         ' placeholder text "txtMessage". It reads through the property, so _ExceptionHandler must
         ' already be assigned.
-        txtMessage.Text = ExceptionHandler.Xml.InnerText.ToString
+        txtMessage.Text = ExceptionHandler.Xml.InnerText
         ToolStrip.Renderer = New CustomToolStripProfessionalRenderer()
 
     End Sub

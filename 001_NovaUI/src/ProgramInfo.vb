@@ -7,8 +7,6 @@ Imports System.Diagnostics.FileVersionInfo
 Imports System.Windows.Forms.SystemInformation
 Imports System.Threading
 
-Imports ADGV = Nova.Tools
-
 #End Region
 
 ''' <summary>
@@ -46,8 +44,8 @@ Public Class ProgramInfo : Inherits System.Windows.Forms.UserControl
 		If myAssembly Is Nothing Then 'If Console.Net
 			myAssembly = [Assembly].GetExecutingAssembly
 		End If
-		VersionInfo = ADGV.GetExeVersion()
-		picIcon.Image = Tools.GetAssocIconBitmap(VersionInfo.FileName, ADGV.IconSize.Small)
+		VersionInfo = Nova.Tools.GetExeVersion()
+		picIcon.Image = Tools.GetAssocIconBitmap(VersionInfo.FileName, Nova.Tools.IconSize.Small)
 		lblInfo1.Text = VersionInfo.FileDescription
         lblComments.Text = VersionInfo.Comments
         lblVersion.Text = VersionInfo.ProductVersion

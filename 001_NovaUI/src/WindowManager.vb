@@ -249,7 +249,7 @@ Public Class WindowSelector
   Public Function ByType(ByVal type As Type, ByVal createNewIfNecessary As Boolean) As Form
     For Each f In mForms
       If f.GetType Is type Then
-        Return CType(f, Form)
+        Return f
       End If
     Next
     If createNewIfNecessary Then

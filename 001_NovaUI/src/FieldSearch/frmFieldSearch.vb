@@ -99,7 +99,7 @@ Public Class frmFieldSearch
     Public Overrides Sub Refresh()
         Me.Text = "Suchen in [" & Me.mFieldSearch.Caption & "]"
         ' A Nothing value leaves the text box unchanged.
-        If (Me.mFieldSearch.Value IsNot Nothing) Then Me.txtSearch.Text = CType(Me.mFieldSearch.Value, Object).ToString()
+        If (Me.mFieldSearch.Value IsNot Nothing) Then Me.txtSearch.Text = Me.mFieldSearch.Value.ToString()
         MyBase.Refresh()
     End Sub
 

@@ -168,7 +168,7 @@ Public Class HttpConnection : Inherits UserControl
             txtAuthDomain.Text = ""
             txtProxyServer.Text = ""
             ' These defaults give port 8080 and a 20 second timeout. Both lie inside the designer
-            ' ranges of 1..9999 and 1..300.
+            ' ranges of 1..65535 and 1..300.
             nudProxyPort.Value = 8080
             txtProxyUser.Text = ""
             txtProxyPassword.Text = ""
@@ -193,7 +193,7 @@ Public Class HttpConnection : Inherits UserControl
             optProxyAuth2.Checked = c.ProxyAuthentification = Utility.HttpConnection.ProxyAuthentificationUsageID.Benutzerdefiniert
 
             txtProxyServer.Text = c.ProxyServer
-            ' NumericUpDown throws if ProxyPort is outside 1..9999. The same applies below for
+            ' NumericUpDown throws if ProxyPort is outside 1..65535. The same applies below for
             ' TimeOut outside 1..300.
             nudProxyPort.Value = c.ProxyPort
             txtProxyUser.Text = c.ProxyUser

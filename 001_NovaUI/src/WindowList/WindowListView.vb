@@ -98,9 +98,7 @@ Namespace WindowList
 
       ClearItems()
       For Each Child In mChildren
-        'NEU
         If Child.Visible = True Then
-          'END NEU
           If WindowList.ImplementsIWindowList(Child.GetType) Then
             With DirectCast(Child, IWindowList)
               GroupName = .WindowList.Group

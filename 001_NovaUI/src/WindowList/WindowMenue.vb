@@ -93,9 +93,7 @@ Namespace WindowList
       Dim Group As ToolStripMenuItem = Nothing
       ClearItems()
       For Each Child As Form In mChildren
-        'NEU
         If Child.Visible = True Then
-          'END NEU
           If WindowList.ImplementsIWindowList(Child.GetType) Then
             With DirectCast(Child, IWindowList)
               GroupName = .WindowList.Group

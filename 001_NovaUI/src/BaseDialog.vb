@@ -7,14 +7,14 @@ Partial Public Class BaseDialog
   End Sub
 
   Private Sub BaseDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Dim autInfo As System.Reflection.Assembly
+    Dim exeAssembly As System.Reflection.Assembly
     Dim myFVI As FileVersionInfo
 
     ' The entry assembly can be Nothing, for example under the designer. In that case the designer
     ' title and icon stay.
-    autInfo = System.Reflection.Assembly.GetEntryAssembly()
-    If autInfo IsNot Nothing Then
-      myFVI = FileVersionInfo.GetVersionInfo(autInfo.Location)
+    exeAssembly = System.Reflection.Assembly.GetEntryAssembly()
+    If exeAssembly IsNot Nothing Then
+      myFVI = FileVersionInfo.GetVersionInfo(exeAssembly.Location)
       Me.Text = myFVI.FileDescription
       Me.Icon = GetAssocIcon(myFVI.FileName, IconSize.Small)
       myFVI = Nothing

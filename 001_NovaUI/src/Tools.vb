@@ -93,7 +93,7 @@ Public Class Tools
 		Dim strComma As String
 		Dim nSelectionStart As Integer
 		Dim nSelectionLength As Integer
-		Dim nMinus As Boolean = False
+		Dim bSign As Boolean = False
 		Dim strText As String
 		Dim nLen As Integer
 
@@ -137,14 +137,14 @@ Public Class Tools
 
 				' A sign already standing before the caret is not counted and may not be typed again.
 				If nSelectionStart > 0 AndAlso (strBeforeKey.Substring(0, 1) = "-" Or strBeforeKey.Substring(0, 1) = "+") Then
-					nMinus = True
+					bSign = True
 				End If
 
 				' Only +, -, digits and the current decimal separator get past this point.
 				Select Case Asc(e.KeyChar)
 					Case 43, 45    '+ oder - Zeichen
-						If nMinus = False Then
-							GoTo test1
+						If bSign = False Then
+							GoTo LengthCheck
 						Else
 							Return False
 						End If
@@ -153,10 +153,10 @@ Public Class Tools
 					Case Else
 						Return False
 				End Select
-test1:
+LengthCheck:
 				'3-stellige Zahl
 				'<Max>n<.><m>
-				If nMinus Then
+				If bSign Then
 					nLen = strBeforeKey.Length - 1
 				Else
 					nLen = strBeforeKey.Length
@@ -198,7 +198,7 @@ test1:
 	''' <summary>
 	''' SHGetFileInfo API
 	''' </summary>
-	Private Declare Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As ShellFileInfoType, ByVal ByValcbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+	Private Declare Function SHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As ShellFileInfoType, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
 	Private Declare Function DestroyIcon Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Long
 
 	''' <summary>

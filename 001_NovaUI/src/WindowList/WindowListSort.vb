@@ -13,18 +13,18 @@ Public Class WindowListSort : Inherits System.Collections.Generic.Comparer(Of Sy
 		Dim strYGroup As String
 
 		If WindowList.ImplementsIWindowList(x.GetType) Then
-			Dim xGet As IWindowList = CType(x, IWindowList)
-			strXText = xGet.WindowList.Title
-			strXGroup = xGet.WindowList.Group
+			Dim xWindow As IWindowList = CType(x, IWindowList)
+			strXText = xWindow.WindowList.Title
+			strXGroup = xWindow.WindowList.Group
 		Else
 			strXText = x.Text
 			strXGroup = "Sonstige"
 		End If
 
 		If WindowList.ImplementsIWindowList(y.GetType) Then
-			Dim yGet As IWindowList = CType(y, IWindowList)
-			strYText = yGet.WindowList.Title
-			strYGroup = yGet.WindowList.Group
+			Dim yWindow As IWindowList = CType(y, IWindowList)
+			strYText = yWindow.WindowList.Title
+			strYGroup = yWindow.WindowList.Group
 		Else
 			strYText = y.Text
 			strYGroup = "Sonstige"

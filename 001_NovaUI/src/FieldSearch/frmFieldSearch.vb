@@ -1,7 +1,7 @@
 Namespace FieldSearch
 ''' <summary>
-''' Search dialog that is kept between uses. Closing only hides it, and the wrapped FieldSearch
-''' holds the caption, value, comparing mode and direction.
+''' Search dialog that is kept between uses. A user's close only hides it, and the wrapped
+''' FieldSearch holds the caption, value, comparing mode and direction.
 ''' </summary>
 Public Class frmFieldSearch
     

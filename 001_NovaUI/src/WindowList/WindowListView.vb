@@ -23,7 +23,7 @@ Namespace WindowList
       Set(ByVal value As Generic.List(Of Form))
         Try
           ' While this flag is set, selection changes raised by clearing or adding items do not
-          ' bring windows to the front. Finally resets it even when the rebuild throws.
+          ' activate windows. Finally resets it even when the rebuild throws.
           mbChangeIntern = True
           mChildren = value
           Me.SuspendLayout()
